@@ -219,9 +219,9 @@ Public Class mainForm
                         'indoor present (addr. 2 --> bit0. bit0=1 --> ON)
                         lblSensorState.Text = "1"
                         If mode = "NORMAL" Then
-                            Me.send_net_data("OUTDW_2_2")
-                        ElseIf mode = "SAFE" Then
                             Me.send_net_data("OUTDW_2_1")
+                        ElseIf mode = "SAFE" Then
+                            Me.send_net_data("OUTDW_2_2")
                             ' Starting the alarm while it already runs does not reset
                             ' tmrAlarmCount.
                             tmrAlarm.Start()
