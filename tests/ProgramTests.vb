@@ -82,6 +82,7 @@ Public Class ProgramTests
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToArray()
             form.Dispose()
         Next
+        Application.DoEvents()
         If server IsNot Nothing Then server.Close()
         listener.Stop()
         If settings IsNot Nothing Then settings.Reload()
@@ -264,6 +265,7 @@ Public Class ProgramTests
     Public Sub SalvaSavesAndRestartsEsciEnds(program As String)
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, program & ".exe")
         Dim home As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(home)
         Dim start As New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False}
         start.EnvironmentVariables("HOME") = home
         start.EnvironmentVariables.Remove("XDG_CONFIG_HOME")
