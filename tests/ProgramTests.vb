@@ -12,7 +12,7 @@ Public Class ProgramTests
     ' Opens the main window from My.Forms, as the program does, with My.Settings pointed at the
     ' listener; with listening False the port stays closed until listener.Start().
     Private Sub Open(program As String, Optional listening As Boolean = True)
-        settings = If(program = "001", CType(Global.domoexample.My.MySettings.Default, ApplicationSettingsBase), Global.WindowsApplication1.My.MySettings.Default)
+        settings = SettingsOf(program)
         listener.Start()
         Dim port As Integer = CType(listener.LocalEndpoint, IPEndPoint).Port
         settings("IP_srv_address") = "127.0.0.1"
@@ -24,6 +24,11 @@ Public Class ProgramTests
         main = MainOf(program)
         main.Show()
     End Sub
+
+    Private Shared Function SettingsOf(program As String) As ApplicationSettingsBase
+        If program = "001" Then Return Global.domoexample.My.MySettings.Default
+        Return Global.WindowsApplication1.My.MySettings.Default
+    End Function
 
     Private Shared Function MainOf(program As String) As Form
         If program = "001" Then Return Global.domoexample.My.MyProject.Forms.mainForm
@@ -215,7 +220,7 @@ Public Class ProgramTests
 
     <Theory, InlineData("001"), InlineData("002")>
     Public Sub StartupSettingsConnect(program As String)
-        settings = If(program = "001", CType(Global.domoexample.My.MySettings.Default, ApplicationSettingsBase), Global.WindowsApplication1.My.MySettings.Default)
+        settings = SettingsOf(program)
         settings("Autoconnect") = True
         Open(program)
         Assert.Equal("Server connesso.", C("txtStatus").Text)
