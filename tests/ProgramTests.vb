@@ -284,6 +284,7 @@ Public Class ProgramTests
             End Using
             Dim saved As String = File.ReadAllText(Directory.GetFiles(home, "user.config", SearchOption.AllDirectories).Single())
             Assert.Matches("""Autoconnect""[^/]*<value>True<", saved)
+            Assert.Matches("""IP_srv_address""[^/]*<value>127\.0\.0\.1<", saved)
             Click("Esci")
             Assert.True(Until(Function() Not Running(exe), 20000))
         Finally
