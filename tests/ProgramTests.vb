@@ -153,6 +153,16 @@ Public Class ProgramTests
         Send("TEMPR_4_30.0_READERR")
         Pump(300)
         Assert.Equal({"21.5", "19.0"}, {C("lblTemp1").Text, C("lblTemp2").Text})
+
+        ' Replies come with no separator: two in one read, then a short one, one with a
+        ' non-numeric address and one split across two reads.
+        Send("TEMPR_3_22.5_READOKTEMPR_4_18.0_READOK")
+        Assert.True(Until(Function() C("lblTemp1").Text = "22.5" And C("lblTemp2").Text = "18.0"))
+        Send("TEMPR_3TEMPR_x_30.0_READOKTEMPR_3_2")
+        Pump(300)
+        Assert.Equal({"22.5", "18.0"}, {C("lblTemp1").Text, C("lblTemp2").Text})
+        Send("3.5_READOK")
+        Assert.True(Until(Function() C("lblTemp1").Text = "23.5"))
     End Sub
 
     Private Sub Motion(value As String, state As String, output As String)
@@ -168,6 +178,7 @@ Public Class ProgramTests
         Connect()
         C("chkOpExecute").Checked = True
         Motion("1", "1", "OUTDW_2_1")
+        Send("INDR_2_x_READOK")
         Motion("0", "0", "OUTDW_2_0")
         Motion("4", "0", "OUTDW_2_0")
         C("btnSafe").PerformClick()

@@ -15,6 +15,8 @@ Public Class mainForm
 
     Dim mode As String
 
+    Dim data_buffer As String = "" 'resto della lettura precedente, non ancora un messaggio intero
+
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Timeout_ReConn is in seconds, so 5 gives 5000 ms. A value below 1 makes the interval
@@ -67,6 +69,7 @@ Public Class mainForm
             tmrProcedure.Start()
 
         Catch
+            net_client.Close() 'rilascio il socket del tentativo fallito
             btnDisconnect.Enabled = False
             btnConnect.Enabled = True
             btnImp.Enabled = True
@@ -88,11 +91,20 @@ Public Class mainForm
             Dim ResposeRecived(net_client.Available() - 1) As Byte 'inizializzo array pari al messaggio ricevuto
             net_stream.Read(ResposeRecived, 0, ResposeRecived.Length) 'leggo dati ricevuti
 
-            data_rd = Encoding.UTF8.GetString(ResposeRecived) 'converto bytes ricevuti => STRING
+            data_rd = data_buffer & Encoding.UTF8.GetString(ResposeRecived) 'converto bytes ricevuti => STRING
 
-            decode_data(data_rd) 'decodifico il contenuto della stringa
+            ' Replies have no separator: each one ends after READOK or where the next TEMPR_ or
+            ' INDR_ begins. The last piece is kept until the next read, as it may be incomplete.
+            Dim messages() As String = System.Text.RegularExpressions.Regex.Split(data_rd, "(?<=READOK)|(?<=.)(?=TEMPR_|INDR_)")
+            data_buffer = messages(messages.Length - 1)
+            For i As Integer = 0 To messages.Length - 2
+                decode_data(messages(i)) 'decodifico il contenuto della stringa
+            Next
 
-            tmrConState.Start() 'sincronizzo stato connessione con chiamate dati
+            ' A failed send inside decode_data has disconnected, so the keep-alive stays stopped.
+            If (tcp_net_connected = True) Then
+                tmrConState.Start() 'sincronizzo stato connessione con chiamate dati
+            End If
         End If
 
     End Sub
@@ -219,8 +231,10 @@ Public Class mainForm
 
         System.Threading.Thread.Sleep(60) 'ritardo serve per sincornizzare comunicazioni
 
-        ' A message needs at least four '_' fields, for example TEMPR_3_<value>_READOK.
+        ' A message needs at least four '_' fields, for example TEMPR_3_<value>_READOK, and a
+        ' numeric address; any other is skipped.
         Dim str_data() As String = data_to_decode.Split("_"c)
+        If (str_data.Length < 4 OrElse Not IsNumeric(str_data(1))) Then Exit Sub
 
         Select Case str_data(0)
             Case "TEMPR"
@@ -234,7 +248,7 @@ Public Class mainForm
                     lblTemp2.Text = str_data(2)
                 End If
             Case "INDR"
-                If (str_data(3) = "READOK" And str_data(1) = 2) Then
+                If (str_data(3) = "READOK" And str_data(1) = 2 And IsNumeric(str_data(2))) Then
 
                     ' Only bit 0 of the value is the motion flag; for example, "5" And 1 = 1
                     ' counts as motion and "4" does not. With chkOpExecute unchecked this falls to

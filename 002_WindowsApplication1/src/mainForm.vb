@@ -16,6 +16,11 @@ Public Class mainForm
     ''' </summary>
     Private mode As String
 
+    ''' <summary>
+    ''' What the previous read left that is not yet a whole message.
+    ''' </summary>
+    Private data_buffer As String = ""
+
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The setting is in seconds: 10 gives 10000 ms.
@@ -69,6 +74,7 @@ Public Class mainForm
             tmrProcedure.Start()
 
         Catch ex As Exception
+            net_client.Close()
             btnDisconnect.Enabled = False
             btnConnect.Enabled = True
             btnImp.Enabled = True
@@ -89,11 +95,20 @@ Public Class mainForm
             Dim DataB(net_client.Available - 1) As Byte ' DataBuffer for reading data
             net_stream.Read(DataB, 0, DataB.Length)
 
-            Dim DataS As String = System.Text.Encoding.UTF8.GetString(DataB) ' Encode the data to string
+            Dim DataS As String = data_buffer & System.Text.Encoding.UTF8.GetString(DataB) ' Encode the data to string
 
-            Call decode_data(DataS)
+            ' Replies have no separator: each one ends after READOK or where the next TEMPR_ or
+            ' INDR_ begins. The last piece is kept until the next read, as it may be incomplete.
+            Dim messages() As String = System.Text.RegularExpressions.Regex.Split(DataS, "(?<=READOK)|(?<=.)(?=TEMPR_|INDR_)")
+            data_buffer = messages(messages.Length - 1)
+            For i As Integer = 0 To messages.Length - 2
+                Call decode_data(messages(i))
+            Next
 
-            tmrConState.Start()
+            ' A failed send inside decode_data has disconnected, so the keep-alive stays stopped.
+            If tcp_net_connected Then
+                tmrConState.Start()
+            End If
         End If
     End Sub
 
@@ -197,9 +212,10 @@ Public Class mainForm
 
         Threading.Thread.Sleep(60)
 
-        ' Messages are expected as TYPE_ADDR_VALUE_STATUS, so at least four fields are needed
-        ' before index 3 is read.
+        ' Messages are expected as TYPE_ADDR_VALUE_STATUS, so at least four fields and a numeric
+        ' address are needed before index 3 is read; any other message is skipped.
         Dim data_split() As String = data_to_decode.Split("_")
+        If data_split.Length < 4 OrElse Not IsNumeric(data_split(1)) Then Exit Sub
 
         Select Case data_split(0)
             Case "TEMPR"
@@ -211,7 +227,7 @@ Public Class mainForm
                 End If
 
             Case "INDR"
-                If data_split(3) = "READOK" And data_split(1) = 2 Then
+                If data_split(3) = "READOK" And data_split(1) = 2 And IsNumeric(data_split(2)) Then
                     ' Only bit0 of the value is tested, so a value of 5 (binary 101) counts as
                     ' present. With chkOpExecute unchecked, the Else branch runs even when bit0 is
                     ' set.
